@@ -17,7 +17,7 @@ Partial Module L_Аналитика
                 Dim myPath As String = sCurDir + "\Выходные_документы\" + _
                           Year(Now()).ToString + "_" + _
                           Month(Now()).ToString + "_" + _
-                          Day(Now()).ToString
+                          Microsoft.VisualBasic.DateAndTime.Day(Now()).ToString
 
                 Dim cmd As OleDb.OleDbCommand
                 Dim myWhere As String = ""

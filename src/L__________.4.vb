@@ -16,7 +16,7 @@ Partial Module L_Аналитика
                 Dim NameLPU As String = ""
                 ' Month and day are not zero-padded, so the fifth day of the third month ends the
                 ' folder name in "_3_5", not "_03_05".
-                Dim strOUT_folder As String = currentDir + "\Выходные_документы\" + CStr(Year(DateAndTime.Now)) + "_" + CStr(Month(DateAndTime.Now)) + "_" + CStr(Day(DateAndTime.Now))
+                Dim strOUT_folder As String = currentDir + "\Выходные_документы\" + CStr(Year(DateAndTime.Now)) + "_" + CStr(Month(DateAndTime.Now)) + "_" + CStr(Microsoft.VisualBasic.DateAndTime.Day(DateAndTime.Now))
                 Dim cmd As Data.OleDb.OleDbCommand
                 Dim strSQLstr As String = ""
                 Dim sSQL_WHERE_ADD_N As String = " and ((Лоты.Лот_Номер)<>0)"

@@ -34,7 +34,7 @@ Partial Module L_Аналитика
                 Dim koment1 As String = ""
                 ' Month and day are not zero-padded, so folder names differ in length across the
                 ' year.
-                Dim fullPatchToFile As String = curr_Path & "\" & "Выходные_документы\" & YEAR(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim fullPatchToFile As String = curr_Path & "\" & "Выходные_документы\" & YEAR(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.DateAndTime.Day(Now)
                 Dim cmd_One As OleDbCommand
                 Dim str_where_lesOrSub As String = ""
                 Dim strWhere_Query_NoPO_2014 As String = " and ((Лоты.Лот_Номер)<>0)"

@@ -25,7 +25,7 @@ Partial Module L_Аналитика
                 Dim Исполнитель As String = ""
                 ' Month and day are not zero-padded, so a single-digit month gives "_9_" rather
                 ' than "_09_".
-                Dim outputDir As String = s & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim outputDir As String = s & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.DateAndTime.Day(Now)
                 Dim myCom As OleDbCommand
                 Dim nn As String = ""
 

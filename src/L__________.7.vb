@@ -21,7 +21,7 @@ Partial Module L_Аналитика
 				Dim nfnExit As String = ""
 				Dim nsubj As String = ""
 				' The month and day are not zero-padded.
-				Dim tmpDir As String = zz & "\Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & Day(Now())
+				Dim tmpDir As String = zz & "\Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & Microsoft.VisualBasic.DateAndTime.Day(Now())
 
 				Dim tmpZap As String = ""
 				' Лот_Номер = 0 marks own-needs records, and any other number marks an auction

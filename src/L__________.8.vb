@@ -20,7 +20,7 @@ Partial Module L_Аналитика
                 Dim npp As String = ""
                 ' The folder name is not zero-padded, e.g. month 3, day 5 gives "_3_5". Each day
                 ' gets its own folder.
-                Dim fileXLS As String = myPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim fileXLS As String = myPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.DateAndTime.Day(Now)
                 Dim myCommand As OleDb.OleDbCommand
                 Dim d As Date
                 Dim myReader As OleDb.OleDbDataReader

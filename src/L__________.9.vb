@@ -30,7 +30,7 @@ Partial Module L_Аналитика
                 Dim RepName As String = ""
                 ' Month and day are not zero-padded, so single-digit values give one-digit parts
                 ' of the folder name.
-                Dim FolderName As String = myPath + "\Выходные_документы\" + CStr(Year(Now)) + "_" + CStr(Month(Now)) + "_" + CStr(Day(Now))
+                Dim FolderName As String = myPath + "\Выходные_документы\" + CStr(Year(Now)) + "_" + CStr(Month(Now)) + "_" + CStr(Microsoft.VisualBasic.DateAndTime.Day(Now))
                 sExcelFile = myPath + "\Шаблоны\Сведения о договорах_субъект.xlsx"
                 ' This check runs before the connection is opened, so a missing template never
                 ' touches the database.
@@ -135,7 +135,7 @@ Partial Module L_Аналитика
                     Exit Sub
                 End If
 
-                Dim FName As String = CStr(Year(Now)) & "_" & CStr(Month(Now)) & "_" & CStr(Day(Now))
+                Dim FName As String = CStr(Year(Now)) & "_" & CStr(Month(Now)) & "_" & CStr(Microsoft.VisualBasic.DateAndTime.Day(Now))
 
                 myExcel = CreateObject("Excel.Application")
 

@@ -24,7 +24,7 @@ Partial Module L_Аналитика
                 Dim textSub As String
                 textSub = ""
                 '//Задаем имя новой папки
-                FileSaveNew = myNewDirPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                FileSaveNew = myNewDirPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.DateAndTime.Day(Now)
                 FileShablon = myNewDirPath & "\Шаблоны\13-ОIP_2_шаблон.xls"
                 ' Region "47" uses its own template because its queries write one more column.
                 If codeSub = "47" Then FileShablon = myNewDirPath & "\Шаблоны\13-ОIP_2_шаблон_Магадан.xls"

@@ -211,13 +211,78 @@ Partial Public Class frmВводЛлот
     End Sub
 
     '=======================================================================================================================
-    Private Sub Price2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Z.KeyPress, cmbox_INN.KeyPress
+    Private Sub Price2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Z.KeyPress, cmbox_INN.KeyPress, txtbox_NumLot.KeyPress, txtbox_КолвоЕлей.KeyPress
         ' Only Enter (13), Backspace (8) and digits get through; commas, points and spaces are
         ' dropped.
         If Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar) Then
             e.Handled = True
         End If
     End Sub
+    ''' <summary>
+    ''' Boxes of fractional numbers take digits, Enter, Backspace and one comma.
+    ''' </summary>
+    Private Sub Decimal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Kozvl1.KeyPress, txtbox_Kozvl2.KeyPress, txtbox_Kozvl3.KeyPress, txtbox_Kozvl4.KeyPress, txtbox_Sqrl.KeyPress, txtbox_Объем1.KeyPress, txtbox_Объем2.KeyPress, txtbox_ОбъемЕлей.KeyPress, txtbox_Цена1.KeyPress, txtbox_Цена2.KeyPress, txtbox_Цена3.KeyPress
+        If e.KeyChar = "," AndAlso Not sender.Text.Contains(",") Then Exit Sub
+        Price2_KeyPress(sender, e)
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        Dim errMsg As String = ""
+        If Trim(txtbox_NumLot.Text) = "" Then
+            errMsg = "Не введен номер лота!"
+        ElseIf Val(txtbox_NumLot.Text) > 32766 Then
+            errMsg = "Номер лота не должен превышать 32766"
+        ElseIf cmbox_Лесничество.SelectedIndex = -1 Then
+            errMsg = "Не выбрано лесничество!"
+        ElseIf cmbox_ВидЗаготовки.SelectedIndex = -1 Then
+            errMsg = "Не выбрана цель заготовки древесины!"
+        ElseIf cdlotOs <> "01" Then
+            m_Functions.CheckINN(Trim(cmbox_INN.Text), errMsg)
+        End If
+        If errMsg <> "" Then
+            MsgBox(errMsg, MsgBoxStyle.Exclamation, "Ошибка ввода")
+            Exit Sub
+        End If
+
+        Dim cdLes As String = cmbox_Лесничество.SelectedValue.ToString
+        Dim numLot As String = CInt(Val(txtbox_NumLot.Text)).ToString
+        ' The lot's columns and their values, in the order of the ? marks.
+        Dim names() As String = {"Год", "Период", "КодСубъектаРФ", "КодЛесничестваАук", "Аукцион_Дата", "Аукцион_Номер", "КодЛесничества", "Лот_Номер", "КодПризнака", "Площадь_га", "Объём", "Объём_дровяной", "КолвоЕлок", "Объём_заготовки_еловых", "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот", "Коэф_1", "Коэф_2", "Коэф_3", "Коэф_4", "Коэф_", "КолЗаявителей", "Повторно", "КодОсобенностей", "Договор_ОПФ", "Договор_Организация", "Договор_ИНН", "ДоговорДата", "Срок", "Договор_Количество"}
+        Dim values As New List(Of Object) From {codeYear, aukPer, codeSub, aukLes, Date.Parse(aukDate), aukNum, cdLes, CInt(numLot), cmbox_ВидЗаготовки.SelectedValue.ToString, m_Число(txtbox_Sqrl), m_Число(txtbox_Объем1), m_Число(txtbox_Объем2), m_Число(txtbox_КолвоЕлей), m_Число(txtbox_ОбъемЕлей), m_Число(txtbox_Цена1), m_Число(txtbox_Цена2), m_Число(txtbox_Цена3), m_Число(txtbox_Kozvl1), m_Число(txtbox_Kozvl2), m_Число(txtbox_Kozvl3), m_Число(txtbox_Kozvl4), m_Число(txtbox_Kozvl), CInt(Val(txtbox_Z.Text)), Chbx_replay.Checked, cdlotOs, cmbox_OPF.Text, Trim(cmbox_Org.Text), Trim(cmbox_INN.Text), If(datepicker_ДатаДоговора.CustomFormat = " ", DBNull.Value, CObj(datepicker_ДатаДоговора.Value.Date)), If(datepicker_ДатаОкончания.CustomFormat = " ", DBNull.Value, CObj(datepicker_ДатаОкончания.Value.Date)), dogCount}
+
+        Try
+            Using cn As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
+                cn.Open()
+                Dim sqlCom As New OleDb.OleDbCommand With {.Connection = cn}
+                If mode_ = "edit" Then
+                    ' The row the form was opened with is found by its old forestry and lot number.
+                    sqlCom.CommandText = "UPDATE Лоты SET " & String.Join("=?, ", names) & "=? WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук=? AND КодЛесничества=? AND Аукцион_Дата=? AND Аукцион_Номер=? AND Лот_Номер=?"
+                    values.AddRange({codeYear, codeSub, aukLes, cdLes_, Date.Parse(aukDate), aukNum, CInt(lotNum)})
+                Else
+                    sqlCom.CommandText = "INSERT INTO Лоты (" & String.Join(", ", names) & ") VALUES (" & String.Join(", ", names.Select(Function(n) "?")) & ")"
+                End If
+                For Each value In values
+                    sqlCom.Parameters.AddWithValue("?", value)
+                Next
+                sqlCom.ExecuteNonQuery()
+                cn.Close()
+            End Using
+        Catch ex As Exception
+            MsgBox("Ошибка при сохранении лота: " & ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
+            Exit Sub
+        End Try
+
+        parent_.m_ВзятьДанные()
+        parent_.m_НайтиИндекс(cdLes, aukNum, aukDate, aukLes, numLot)
+        Me.Close()
+    End Sub
+
+    ''' <summary>The box's number, 0 when it is empty or not a number.</summary>
+    Private Function m_Число(ByVal box As TextBox) As Decimal
+        Dim value As Decimal = 0
+        Decimal.TryParse(box.Text, value)
+        Return value
+    End Function
     '-----------------------------------------------------------------------------------------------------------------------
     Public Sub m_ДанныеЛота()
         Try
@@ -283,7 +348,7 @@ Partial Public Class frmВводЛлот
 
     Private Sub btn_НачальнаяЦена_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_НачальнаяЦена.Click
 
-        res = InputBox("Вводимое значение должно быть числом, состоящим из цифр и запятой. Не используйте точки, пробелы и другие знаки препинания." & vbCrLf & vbCrLf & "Введите начальную цену в тыс. руб.:", "Начальная цена предмета аукциона, тыс. руб.")
+        Dim res As String = InputBox("Вводимое значение должно быть числом, состоящим из цифр и запятой. Не используйте точки, пробелы и другие знаки препинания." & vbCrLf & vbCrLf & "Введите начальную цену в тыс. руб.:", "Начальная цена предмета аукциона, тыс. руб.")
         If IsNumeric(res) = True Then
             If res <> "0" Or res <> "" Then
                 ' The value is parsed with the current culture; if parsing fails, TryParse sets

@@ -458,7 +458,7 @@ Module m_Functions
     ''' </summary>
     Public Function convertDate(ByVal curDate As String) As String
         Dim mnt As String = Month(CDate(curDate))
-        Dim dy As String = Day(CDate(curDate))
+        Dim dy As String = Microsoft.VisualBasic.DateAndTime.Day(CDate(curDate))
         Dim yr As String = Year(CDate(curDate))
         Return String.Format("#{0}/{1}/{2}#", mnt, dy, yr)
     End Function
