@@ -206,7 +206,7 @@ Public Class frmАукционы
         If MsgBox(IIf(modeCont = "1", "Вы уверены, что хотите удалить этот аукцион со всеми его лотами?", "Вы уверены, что хотите удалить эту запись?"), vbYesNo, "Удаление записи") = MsgBoxResult.No Then Exit Sub
         Dim key() As Object = {codeYear, codeSub, row.Cells("КодЛесничества").Value.ToString, row.Cells("Аукцион_Дата").Value, row.Cells("Аукцион_Номер").Value.ToString, row.Cells("Период").Value.ToString}
         Try
-            m_Выполнить("DELETE FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND " & IIf(modeCont = "1", "КодЛесничестваАук", "КодЛесничества") & "=? AND Аукцион_Дата=? AND Аукцион_Номер=? AND Период=?", key)
+            m_Выполнить("DELETE FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND " & If(modeCont = "1", "КодЛесничестваАук", "КодЛесничества") & "=? AND Аукцион_Дата=? AND Аукцион_Номер=? AND Период=?", key)
             m_Выполнить("DELETE FROM Аукционы WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничества=? AND Аукцион_Дата=? AND Аукцион_Номер=? AND Период=?", key)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")

@@ -789,6 +789,9 @@ Module m_Functions
                 End If
 
                 dw.RowFilter = sort
+                ' The hosted combo takes the tool strip's binding context, which it may not have
+                ' reached yet while the form loads.
+                .BindingContext = cmb.Owner.BindingContext
                 .DataSource = dw
                 .DisplayMember = "НаименованиеЛесничества"
                 .ValueMember = "КодЛесничества"

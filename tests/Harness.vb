@@ -40,7 +40,7 @@ Module Harness
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         t.Join()
-        If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString() & vbNewLine & "Сообщения: " & String.Join(" | ", Messages))
     End Sub
 
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
