@@ -44,10 +44,10 @@ Partial Public Class frmВводЛлот
     Public lot_Z As Integer = 0
     Public lot_PV As Boolean = False
     ''' <summary>
-    ''' As New builds a separate frmЛоты each time this form is constructed, so parent_ refers to an
-    ''' already open lots list only if the caller assigns that form here.
+    ''' The open lots list, assigned by the caller; a list made here would never be shown or
+    ''' disposed.
     ''' </summary>
-    Public parent_ As New frmЛоты
+    Public parent_ As frmЛоты
     Public mode_ As String = ""
     ''' <summary>
     ''' This field starts True, while the other flags start False or empty.

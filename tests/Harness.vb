@@ -40,6 +40,9 @@ Module Harness
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
         t.Join()
+        ' Forms left to the finalizer would be laid out while the runtime shuts down.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         If failure IsNot Nothing Then Throw New Exception(failure.ToString() & vbNewLine & "Сообщения: " & String.Join(" | ", Messages))
     End Sub
 
