@@ -2,7 +2,7 @@ Imports System.Data.Oledb
 
 Partial Module L_Аналитика
     Public Sub L_Отчёт_Раздел_2_1()
-        Using CnT As New OleDbConnection(Format(strConnBD, strBD))
+        Using CnT As New OleDbConnection(String.Format(strConnBD, strBD))
             ' Подключаемся к базе данных
             Try
                 CnT.Open()
@@ -158,9 +158,9 @@ Partial Module L_Аналитика
                     n = 0
                     ' Numbering continues while column 2 holds a date and stops at the first cell
                     ' that is not one. A lot with an empty Аукцион_Дата therefore ends the
-                    ' numbering early. The number goes one row above the tested row.
+                    ' numbering early. The number goes into the tested row.
                     Do While IsDate(Параметры.myWS.cells(RowTable + n, 2).value)
-                        Параметры.myWS.cells(RowTable + n - 1, 1).value = n
+                        Параметры.myWS.cells(RowTable + n, 1).value = n + 1
                         n += +1
                     Loop
                 Else
@@ -221,7 +221,7 @@ Partial Module L_Аналитика
                     '//Вставляем нумерацию
                     n = 0
                     Do While IsDate(Параметры.myWS.cells(RowTable + n, 2).value)
-                        Параметры.myWS.cells(RowTable + n - 1, 1).value = n
+                        Параметры.myWS.cells(RowTable + n, 1).value = n + 1
                         n += +1
                     Loop
                 End If

@@ -1224,7 +1224,7 @@ Module m_Functions
     Public Sub СоздатьПересФайл(ByVal nameSub As String, ByVal nameLes As String, ByVal Period As String)
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim nameFileZaip As String = "БД_13_ОИП_2_" & Version & "_" & nameSub & IIf(nameLes <> "(Все)", "_" & nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text.ToString() & "_" & frmГлавная.cmbox_ПериодR.Text.ToString()
+            Dim nameFileZaip As String = "БД_13_ОИП_2_" & Version & "_" & nameSub & IIf(Trim(nameLes) <> "(Все)", "_" & nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text.ToString() & "_" & frmГлавная.cmbox_ПериодR.Text.ToString()
             Dim folder As String = Application.StartupPath & "\АрхивыДляПересылки\"
 
             ' Double quotes are not allowed in Windows file names.
