@@ -42,7 +42,7 @@ Module L_program
 
     ''' <summary>Ends the Excel processes that a failed report left behind.</summary>
     Public Sub KillKillEXCEL()
-        For Each p As Process In Process.GetProcessesByName("EXCEL")
+        For Each p In Process.GetProcessesByName("EXCEL")
             p.Kill()
         Next
     End Sub
