@@ -49,12 +49,12 @@ Public Class frmАукционы
             dtGrid.DataSource = bsGrid
             If modeCont = "1" Then
                 dtGrid.Columns.Add(New DataGridViewCheckBoxColumn With {.Name = nameColumnCheck, .HeaderText = nameColumnCheck, .Width = 80})
-                dtGrid.Columns.Add(New DataGridViewButtonColumn With {.Name = "btnLots", .Text = "Лоты", .UseColumnTextForButtonValue = True, .Width = 58})
+                dtGrid.Columns.Add(New DataGridViewButtonColumn With {.Name = "btnLots", .HeaderText = "", .Text = "Лоты", .UseColumnTextForButtonValue = True, .Width = 58})
             End If
-            dtGrid.Columns.Add(New DataGridViewButtonColumn With {.Name = "btnDelete", .Text = "X", .UseColumnTextForButtonValue = True, .Width = 30})
+            dtGrid.Columns.Add(New DataGridViewButtonColumn With {.Name = "btnDelete", .HeaderText = "", .Text = "X", .UseColumnTextForButtonValue = True, .Width = 30})
             For Each col As DataGridViewColumn In dtGrid.Columns
                 col.ReadOnly = col.Name <> nameColumnCheck
-                col.Visible = listShownCaption.ContainsKey(col.Name) Or col.Name = nameColumnCheck Or col.Name.StartsWith("btn")
+                col.Visible = (listShownCaption.ContainsKey(col.Name) And Not (modeCont <> "1" And col.Name.StartsWith("Аукцион_"))) Or col.Name = nameColumnCheck Or col.Name.StartsWith("btn")
                 If listShownCaption.ContainsKey(col.Name) Then col.HeaderText = listShownCaption(col.Name)
             Next
             dtGrid.Columns("НаименованиеЛесничества").Width = 220

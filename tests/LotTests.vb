@@ -44,6 +44,9 @@ Public Class LotTests
                   Assert.Equal("1,1", lot.txtbox_Kozvl.Text)
                   lot.cmbox_WinnerMode.SelectedValue = "02"
                   lot.txtbox_Z.Text = "2"
+                  lot.cmbox_INN.Text = "12345"
+                  lot.btnSave.PerformClick()
+                  Assert.Contains("Количество символов в ИНН", Messages.Last())
                   lot.cmbox_INN.Text = "1234567894"
                   lot.cmbox_Org.Text = "Лес"
                   lot.txtbox_Цена3.Text = "120"
@@ -77,7 +80,7 @@ Public Class LotTests
 
                   lots.btn_Close.PerformClick()
                   Assert.Equal("1-2, 5", auk.dtGrid.Rows(0).Cells("ПереченьЛотов").Value)
-                  Assert.Equal(2, Messages.Count)
+                  Assert.Equal(3, Messages.Count)
               End Sub)
     End Sub
 End Class
