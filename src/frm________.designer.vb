@@ -696,7 +696,6 @@ Partial Class frmВводЛлот
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1100, 620)
         Me.Controls.Add(Me.TableLayoutPanel_0_Главная)
-        Me.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.Name = "frmВводЛлот"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "frmВводЛлот"

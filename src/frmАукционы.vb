@@ -90,7 +90,7 @@ Public Class frmАукционы
 
     ''' <summary>The forestry chosen in the filter, or "" with a message when it is «(Все)».</summary>
     Private Function m_ВыбранноеЛесничество() As String
-        Dim cd As String = cmb_Лесничество.ComboBox.SelectedItem(1).ToString
+        Dim cd As String = If(cmb_Лесничество.ComboBox.SelectedItem Is Nothing, "*", cmb_Лесничество.ComboBox.SelectedItem(1).ToString)
         If cd = "*" Then
             MsgBox("Выберите лесничество в списке ""Лесничество""", MsgBoxStyle.Exclamation, "Ошибка ввода")
             Return ""

@@ -58,6 +58,11 @@ Public Class ExchangeTests
                   Assert.False(File.Exists(Параметры.fileEmptyData))
 
                   main = Configured("47", "00")
+                  ' the three folder buttons open their folders without a complaint
+                  For Each btn In {main.btn_OpenFolderExport, main.btn_OpenFolderImport, main.btn_OpenFolderDocuments}
+                      btn.PerformClick()
+                  Next
+                  Assert.Empty(Messages)
                   Dim imp As frmИмпорт = Nothing
                   Dim t As New Timer With {.Interval = 100}
                   AddHandler t.Tick, Sub()
