@@ -90,6 +90,7 @@ Public Class frmЛоты
                         ' Clearing first drops the button columns of the previous load, so each
                         ' reload adds them once. Because they are added after binding, they always
                         ' sit at the last two indices.
+                        .DataSource = Nothing
                         dtGrid.Columns.Clear()
                         bsGrid = New BindingSource(ds, "Лоты")
                         bdNavigator.BindingSource = bsGrid

@@ -43,6 +43,7 @@ Public Class frmАукционы
                 End Using
             End Using
             Dim filter As String = If(bsGrid Is Nothing, "", bsGrid.Filter)
+            dtGrid.DataSource = Nothing
             dtGrid.Columns.Clear()
             bsGrid = New BindingSource(ds, "Аукционы") With {.Filter = filter}
             bdNavigator.BindingSource = bsGrid
@@ -215,6 +216,7 @@ Public Class frmАукционы
     End Sub
 
     Private Sub btn_Объединить_Click(sender As Object, e As EventArgs) Handles btn_Объединить.Click
+        dtGrid.EndEdit()
         Dim msg As String = m_Functions.m_ОбъединениеАукционов(dtGrid)
         If msg <> "" Then MsgBox(msg, MsgBoxStyle.Exclamation, "Объединение аукционов")
         m_ДаннВТаблицу()

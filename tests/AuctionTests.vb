@@ -37,8 +37,8 @@ Public Class AuctionTests
                   Assert.Equal(0, Rows("SELECT * FROM Аукционы WHERE КодЛесничества='03'").Rows.Count)
 
                   ' the ticked auctions of one date and number become one «Субъект» auction
-                  f.dtGrid.Rows(rowOf("01")).Cells(nameColumnCheck).Value = True
-                  f.dtGrid.Rows(rowOf("02")).Cells(nameColumnCheck).Value = True
+                  ClickCell(f.dtGrid, nameColumnCheck, rowOf("01"))
+                  ClickCell(f.dtGrid, nameColumnCheck, rowOf("02"))
                   f.btn_Объединить.PerformClick()
                   Assert.Equal({"00"}, Rows("SELECT КодЛесничества FROM Аукционы").AsEnumerable().Select(Function(r) r(0).ToString()).ToArray())
                   Assert.Equal("Субъект", f.dtGrid.Rows(0).Cells("НаименованиеЛесничества").Value)
@@ -84,18 +84,19 @@ Public Class AuctionTests
 
                   ' a row chosen in the grid is corrected
                   ChooseForestry(f, "*")
-                  ClickCell(f.dtGrid, "Объём", 0, "OnCellClick")
+                  ClickCell(f.dtGrid, "Объём", 0)
                   Assert.Equal("20", f.txtbox_Объём.Text)
                   f.txtbox_Объём.Text = "30"
                   f.btn_Сохранить.PerformClick()
                   Assert.Equal(30.0, Rows("SELECT Объём FROM Лоты WHERE КодЛесничества=?", f.dtGrid.Rows(0).Cells("КодЛесничества").Value).Rows(0)(0))
                   Assert.Equal(2, Rows("SELECT * FROM Лоты").Rows.Count)
 
-                  ChooseForestry(f, "*")
+                  ChooseForestry(f, "02")
                   Answers.Enqueue(DialogResult.Yes)
-                  ClickCell(f.dtGrid, "btnDelete", 1)
+                  ClickCell(f.dtGrid, "btnDelete", 0)
                   Assert.Equal(1, Rows("SELECT * FROM Лоты").Rows.Count)
                   Assert.Equal(1, Rows("SELECT * FROM Аукционы").Rows.Count)
+                  Assert.True(f.Visible)
               End Sub)
     End Sub
 End Class

@@ -99,8 +99,19 @@ Module Harness
         Return Application.OpenForms.OfType(Of T).Last()
     End Function
 
-    ''' <summary>A click on a grid cell, as the user makes it.</summary>
-    Public Sub ClickCell(grid As DataGridView, column As String, row As Integer, Optional eventName As String = "OnCellContentClick")
-        grid.GetType().GetMethod(eventName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
+    ''' <summary>
+    ''' A click on a grid cell, as the user's mouse makes it under Mono: the cell becomes current, is
+    ''' pressed and raises CellClick, then CellContentClick before the release; the shown form then
+    ''' paints what the click left.
+    ''' </summary>
+    Public Sub ClickCell(grid As DataGridView, column As String, row As Integer)
+        Dim col As Integer = grid.Columns(column).Index
+        grid.CurrentCell = grid(col, row)
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        GetType(DataGridView).GetMethod("OnCellMouseDown", flags).Invoke(grid, {New DataGridViewCellMouseEventArgs(col, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+        For Each name In {"OnCellClick", "OnCellContentClick"}
+            GetType(DataGridView).GetMethod(name, flags).Invoke(grid, {New DataGridViewCellEventArgs(col, row)})
+        Next
+        Application.DoEvents()
     End Sub
 End Module
