@@ -151,9 +151,20 @@ Partial Module L_Аналитика
 
                     cou_rows = 0
 
-                    ' Lists one row per lot rather than grouped totals, so no rows are inserted
-                    ' for this branch.
+                    ' Lists one row per record rather than grouped totals. As in the region
+                    ' branch, each record beyond the two template rows gets a row inserted.
                     mySQL = "select  Лоты.Период, Словарь_Лесничеств.НаименованиеЛесничества, Лоты.Договор_Количество, Лоты.Площадь_га, Лоты.Объём+Лоты.Объём_дровяной AS Выражение1, Лоты.Объём, Лоты.Объём_дровяной, Лоты.Плата_договор, Лоты.Плата_ставка  FROM Лоты INNER JOIN Словарь_Лесничеств ON (Лоты.КодЛесничестваАук = Словарь_Лесничеств.КодЛесничества) AND (Лоты.КодСубъектаРФ = Словарь_Лесничеств.КодСубъектаРФ)" & str_where_lesOrSub & strWhere_Query_NoPO_2015 & " ORDER BY Лоты.Период;"
+                    cmd_One = New OleDbCommand(mySQL, cn1)
+                    rdr = cmd_One.ExecuteReader
+                    Do While rdr.Read
+                        cou_rows = cou_rows + 1
+                    Loop
+                    rdr.Close()
+                    If cou_rows > 2 Then
+                        For num_r = 1 To cou_rows - 2
+                            myWS.Range("A18").EntireRow.Insert(Shift:=-4121, CopyOrigin:=1)
+                        Next
+                    End If
                     CFRXLOut(myWS, mySQL, 17, 1)
 
                 End If

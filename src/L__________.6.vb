@@ -157,6 +157,17 @@ Partial Module L_Аналитика
                                      "Лоты.Плата_договор, Лоты.Плата_ставка " &
                                     " FROM Лоты INNER JOIN Словарь_Лесничеств ON (Лоты.КодЛесничестваАук = Словарь_Лесничеств.КодЛесничества) AND (Лоты.КодСубъектаРФ = Словарь_Лесничеств.КодСубъектаРФ)" & nn & dl0 &
                                   " ORDER BY Лоты.Период;"
+                    myCom = New OleDbCommand(mySQL, myConnection)
+                    rdr = myCom.ExecuteReader
+                    Do While rdr.Read
+                        iStr = iStr + 1
+                    Loop
+                    rdr.Close()
+                    If iStr > 2 Then
+                        For j = 1 To iStr - 2
+                            myWS.Range("A18").EntireRow.Insert(Shift:=-4121, CopyOrigin:=1)
+                        Next
+                    End If
 
                     ' Rows are ordered by period and written from row 17, column 1.
                     CFRXLOut(myWS, mySQL, 17, 1)

@@ -129,13 +129,13 @@ Partial Module L_Аналитика
 
                     rdr.Close()
 
-                    If codeRow > 2 Then
+                    If codeRow > 1 Then
                         For i = 1 To codeRow - 1
                             ' Shift -4121 is xlShiftDown, and CopyOrigin 1 takes formatting from
                             ' the row below, so each new row copies the template row at 17. With
                             ' codeRow rows to fill, codeRow - 1 rows are inserted and the template
                             ' row makes up the last one. For example, 3 lots with 5 usage rows
-                            ' gives codeRow 8 and 7 insertions. When codeRow is 2 or less, nothing
+                            ' gives codeRow 8 and 7 insertions. When codeRow is 1 or less, nothing
                             ' is inserted.
                             myWS.Range("A17").EntireRow.Insert(Shift:=-4121, CopyOrigin:=1)
                         Next
@@ -204,6 +204,7 @@ Partial Module L_Аналитика
                         While myReader.Read
                             j = j + 1
                         End While
+                        myReader.Close()
 
                         ' With no usage rows the call is skipped, and the next lot goes straight
                         ' to the following row.
@@ -255,7 +256,7 @@ Partial Module L_Аналитика
 
                     rdr.Close()
 
-                    If codeRow > 2 Then
+                    If codeRow > 1 Then
                         For i = 1 To codeRow - 1
                             myWS.Range("A17").EntireRow.Insert(Shift:=-4121, CopyOrigin:=1)
                         Next
@@ -311,6 +312,7 @@ Partial Module L_Аналитика
                         While myReader.Read
                             j = j + 1
                         End While
+                        myReader.Close()
 
                         If j <> 0 Then CFRXLOut(myWS, mySQL, numeroRow, 5)
 

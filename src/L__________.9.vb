@@ -26,7 +26,7 @@ Partial Module L_Аналитика
 
                 Dim myPath As String = Directory.GetCurrentDirectory()
                 Dim myExcel As Object
-                Dim SubName As String = ""
+                Dim SubName As String = frmГлавная.cmbox_Субъект.Text
                 Dim RepName As String = ""
                 ' Month and day are not zero-padded, so single-digit values give one-digit parts
                 ' of the folder name.
@@ -58,26 +58,29 @@ Partial Module L_Аналитика
                     End If
                 Next
 
+                ' Every query takes only the contracts of the subject and, unless codeLes is "*",
+                ' of the forestry, as the count of contracts below does.
+                Dim Отбор As String = "((Договоры.КодСубъектаРФ)=?)" & If(codeLes = "*", "", " AND ((Договоры.КодЛесничества)=?)")
                 ' The first part yields row code 10 for timber use '01000'; its last column is a
                 ' constant 0. The second part takes the use code's first three characters as a
                 ' number, so "02000" becomes row 20. Columns 1 to 6 go to sheet columns D to I.
                 Dim SearchString1 As String = "SELECT L_6_ОИП_Свод.КодСтроки, L_6_ОИП_Свод.КолДоговоров, L_6_ОИП_Свод.[Sum-SqrAll], L_6_ОИП_Свод.[Sum-ПлощадьФакИспольз], L_6_ОИП_Свод.[Sum-ВсегоУстВсего], L_6_ОИП_Свод.[Sum-ВсегоФактВсего], L_6_ОИП_Свод.ВсегоФактВсегоНедрев " & _
 " FROM (SELECT 10 AS КодСтроки, Count(Договоры.НомерДоговора) AS [КолДоговоров], Sum(Договоры.SqrAll) AS [Sum-SqrAll], Sum(ОбъемыЗаготовкиДревесины.ПлощадьФакИспольз) AS [Sum-ПлощадьФакИспольз], Sum(ОбъемыЗаготовкиДревесины.ВсегоУстВсего) AS [Sum-ВсегоУстВсего], Sum(ОбъемыЗаготовкиДревесины.ВсегоФактВсего) AS [Sum-ВсегоФактВсего], 0 AS ВсегоФактВсегоНедрев, Договоры.КодВидПраваПользования " & _
-" FROM Договоры INNER JOIN ОбъемыЗаготовкиДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиДревесины.КодСубъектаРФ) " & _
-            "GROUP BY ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов, 10, 0, Договоры.КодВидПраваПользования " & _
+" FROM Договоры INNER JOIN ОбъемыЗаготовкиДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиДревесины.КодСубъектаРФ) WHERE " & Отбор & _
+            " GROUP BY ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов, 10, 0, Договоры.КодВидПраваПользования " & _
             "HAVING(((ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов) = '01000')) " & _
             "UNION SELECT Val(Left([КодВидИcпользованияЛесов],3)) AS КодСтроки, Count(ОбъемыЗаготовкиНеДревесины.НомерДоговора) AS [Count-НомерДоговора], Sum(ОбъемыЗаготовкиНеДревесины.ПлощадьУстан) AS [Sum-SqrAll], Sum(ОбъемыЗаготовкиНеДревесины.ПлощадьФакИспольз) AS [Sum-ПлощадьФакИспольз], Sum(ОбъемыЗаготовкиНеДревесины.ОбъёмУстанЕжегод) AS [Sum-ОбъёмУстанЕжегод], Sum(ОбъемыЗаготовкиНеДревесины.ФактЗаготовлено) AS [Sum-ФактЗаготовлено], Sum(ОбъемыЗаготовкиНеДревесины.ФактЗаготовленоДревесины) AS [Sum-ФактЗаготовленоДревесины], Договоры.КодВидПраваПользования " & _
-            "FROM Договоры INNER JOIN ОбъемыЗаготовкиНеДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) " & _
-            "GROUP BY Val(Left([КодВидИcпользованияЛесов],3)), Договоры.КодВидПраваПользования) as L_6_ОИП_Свод WHERE (((L_6_ОИП_Свод.КодВидПраваПользования)='{0}'));"
+            "FROM Договоры INNER JOIN ОбъемыЗаготовкиНеДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) WHERE " & Отбор & _
+            " GROUP BY Val(Left([КодВидИcпользованияЛесов],3)), Договоры.КодВидПраваПользования) as L_6_ОИП_Свод WHERE (((L_6_ОИП_Свод.КодВидПраваПользования)='{0}'));"
 
                 Dim SearchString2 As String = "SELECT Sum(ОбъемыЗаготовкиНеДревесины.ФактЗаготовленоДревесины) AS [Sum-ФактЗаготовленоДревесины] " & _
- " FROM Договоры INNER JOIN ОбъемыЗаготовкиНеДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) WHERE (((Договоры.КодВидПраваПользования)='{0}'));"
+ " FROM Договоры INNER JOIN ОбъемыЗаготовкиНеДревесины ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) WHERE (((Договоры.КодВидПраваПользования)='{0}') AND " & Отбор & ");"
 
                 ' Count and area come from Договоры alone, so a contract with several volume rows
                 ' is counted once in the total row.
                 Dim SearchString3 As String = "SELECT Count(Договоры.НомерДоговора) AS [Count-НомерДоговора], Sum(Договоры.SqrAll) AS [Sum-SqrAll] " & _
 " FROM Договоры " & _
-" WHERE (((Договоры.КодВидПраваПользования)='{0}'));"
+" WHERE (((Договоры.КодВидПраваПользования)='{0}') AND " & Отбор & ");"
 
                 conn.Open()
 
@@ -159,6 +162,11 @@ Partial Module L_Аналитика
                         ' icol1 + 1 is the right-type code filtered in the outer WHERE.
                         SearchString = String.Format(SearchString1, icol1 + 1)
                         sR = New OleDbCommand(SearchString, conn)
+                        ' Both parts of the UNION take the subject and forestry.
+                        For Each part In {1, 2}
+                            sR.Parameters.AddWithValue("?", If(Параметры.codeSub, ""))
+                            If codeLes <> "*" Then sR.Parameters.AddWithValue("?", If(codeLes, ""))
+                        Next
                         dR = sR.ExecuteReader()
                         While dR.Read()
                             ' This scans 43 rows starting at st, comparing each SQL row code with
@@ -181,6 +189,8 @@ Partial Module L_Аналитика
 
                         SearchString = String.Format(SearchString2, icol1 + 1)
                         sR = New OleDbCommand(SearchString, conn)
+                        sR.Parameters.AddWithValue("?", If(Параметры.codeSub, ""))
+                        If codeLes <> "*" Then sR.Parameters.AddWithValue("?", If(codeLes, ""))
                         dR = sR.ExecuteReader()
                         ' The total row is the last scanned row, st + 42 (row 55 or 47). These
                         ' writes come after the row loop, so they take precedence there.
@@ -191,6 +201,8 @@ Partial Module L_Аналитика
 
                         SearchString = String.Format(SearchString3, icol1 + 1)
                         sR = New OleDbCommand(SearchString, conn)
+                        sR.Parameters.AddWithValue("?", If(Параметры.codeSub, ""))
+                        If codeLes <> "*" Then sR.Parameters.AddWithValue("?", If(codeLes, ""))
                         dR = sR.ExecuteReader()
                         While dR.Read()
                             Параметры.myWS.cells(st(icol1) + 42, 4).value = dR(0)

@@ -92,7 +92,8 @@ Public Class frmЛоты
                         ' sit at the last two indices.
                         .DataSource = Nothing
                         dtGrid.Columns.Clear()
-                        bsGrid = New BindingSource(ds, "Лоты")
+                        ' A reload keeps the forestry filter of the previous load.
+                        bsGrid = New BindingSource(ds, "Лоты") With {.Filter = If(bsGrid Is Nothing, "", bsGrid.Filter)}
                         bdNavigator.BindingSource = bsGrid
                         .DataSource = bsGrid
                     End With
@@ -290,10 +291,7 @@ Public Class frmЛоты
                 ' Distinct keeps the first occurrence of each number, so 1, 2, 2, 5 gives 1, 2, 5
                 ' in the order the database returned them.
                 listLots = (From r In dt Select r.Field(Of Short)("Лот_Номер")).Distinct().ToList()
-                ' With no lots, ПереченьЛотов keeps its stored value and the parent is not
-                ' refreshed. Finally still runs on this exit.
-                If listLots.Count = 0 Then Exit Sub
-
+                ' With no lots, ПереченьЛотов is emptied.
                 listLotsStr = ListToString(listLots)
                 ' The SET value is the first ?, so @ПереченьЛотов must be added before the WHERE
                 ' parameters. КодЛесничества in Аукционы is matched with aukLes.

@@ -89,7 +89,7 @@ Public Class frmГлавная
         m_Functions.m_ЧистимИтогАукционПриНет()
         Dim strError As String = m_Functions.m_ЗаполнитьКонтроль(False)
         ' A non-empty control result stops the export before any report section is built.
-        If strError <> "" Then Throw New MyException(strError)
+        If strError <> "" Then MsgBox(strError, MsgBoxStyle.Exclamation, "Ошибки") : Exit Sub
 
         L_Аналитика.L_Отчёт_Раздел_2_1()
         L_Аналитика.L_Отчёт_Раздел_2_2_лесн()
@@ -142,7 +142,7 @@ Public Class frmГлавная
         m_Functions.m_ПочиститьОбновить("ЧистПустАукц")
 
         Dim strError As String = m_Functions.m_ЗаполнитьКонтроль(False)
-        If strError <> "" Then Throw New MyException(strError)
+        If strError <> "" Then MsgBox(strError, MsgBoxStyle.Exclamation, "Ошибки") : Exit Sub
         ' The folder is created if it does not exist and opened whether or not there is data to
         ' send.
         If Not IO.Directory.Exists(Application.StartupPath & "\АрхивыДляПересылки") Then IO.Directory.CreateDirectory(Application.StartupPath & "\АрхивыДляПересылки")

@@ -133,7 +133,7 @@ Partial Public Class frmВводЛлот
                         datepicker_ДатаОкончания.CustomFormat = " "
                     Else
                         'проверка на ошибочную дату окончания договора
-                        If dd2 < dd1 Or dd2 > dd1.AddDays(365) Then
+                        If dogDate1 <> "" And (dd2 < dd1 Or dd2 > dd1.AddDays(365)) Then
                             datepicker_ДатаОкончания.Format = DateTimePickerFormat.Custom
                             datepicker_ДатаОкончания.CustomFormat = " "
                             MsgBox("Введенный ранее срок действия договора превышает один год в нарушение п. 5 статьи 75 Лесного кодекса РФ.", MsgBoxStyle.Exclamation, "Ошибка")
@@ -350,7 +350,7 @@ Partial Public Class frmВводЛлот
 
         Dim res As String = InputBox("Вводимое значение должно быть числом, состоящим из цифр и запятой. Не используйте точки, пробелы и другие знаки препинания." & vbCrLf & vbCrLf & "Введите начальную цену в тыс. руб.:", "Начальная цена предмета аукциона, тыс. руб.")
         If IsNumeric(res) = True Then
-            If res <> "0" Or res <> "" Then
+            If res <> "0" And res <> "" Then
                 ' The value is parsed with the current culture; if parsing fails, TryParse sets
                 ' Price2_ to 0.
                 Decimal.TryParse(res, Price2_)

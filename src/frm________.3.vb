@@ -57,13 +57,14 @@ Partial Public Class frmВводЛлот
                 conn.Open()
 
                 ' Filled from the cached dataset table. The opened connection is not used for the
-                ' read. Any error is ignored and the list stays as it was.
+                ' read. An error is shown and the list stays as it was.
                 Dim arr() As String = Параметры.ds.Tables("Сп_ОПФ").AsEnumerable().Select(Function(r_) r_.Field(Of String)("КраткоеОПФ")).ToArray()
 
                 cmbox_OPF.Items.Clear()
                 cmbox_OPF.Items.AddRange(arr)
 
             Catch ex As Exception
+                MsgBox("Ошибка при заполнении списков Сп_ОПФ", MsgBoxStyle.Exclamation, "Oшибка")
             Finally
                 conn.Close()
             End Try

@@ -271,12 +271,12 @@ Module m_Functions
                 .SelectedIndex = 0
             End With
 
-            dw = ds.Tables.Item("Сп_ГодОтчёта").DefaultView
+            dw = ds.Tables.Item("Сп_Год").DefaultView
             With cmbox_Год
                 dw.RowFilter = ""
-                .DisplayMember = "ГодОтчёта"
-                .ValueMember = "ГодОтчёта"
-                If codeYear <> "" Then dw.RowFilter = "ГодОтчёта='" & codeYear & "'"
+                .DisplayMember = "Год"
+                .ValueMember = "Год"
+                If codeYear <> "" Then dw.RowFilter = "Год='" & codeYear & "'"
                 .DataSource = dw
                 .SelectedIndex = 0
             End With
@@ -628,12 +628,13 @@ Module m_Functions
                     Dim cmd As New OleDb.OleDbCommand
                     cmd.Connection = conn
                     cmd.Transaction = transaction
+                    Dim connection As OleDb.OleDbConnection = Nothing
 
                     Try
                         ' Jet 4.0 reads .xls files only. HDR=YES makes the first row headers, so
                         ' those cells must match the names from GetColumns.
                         Dim cstr_ As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & fdial.FileName & ";Extended Properties=" & """" & "Excel 8.0;HDR=YES;" & """"
-                        Dim connection As OleDb.OleDbConnection = New OleDb.OleDbConnection(cstr_)
+                        connection = New OleDb.OleDbConnection(cstr_)
                         connection.Open()
                         For Each item In dictSheetsAndTables
                             Dim tableName As String = "[" & item.Value & "$]"
@@ -681,6 +682,7 @@ Module m_Functions
                         transaction.Rollback()
                         MsgBox(ex.Message)
                     Finally
+                        If connection IsNot Nothing Then connection.Close()
                         conn.Close()
                         cmd.Dispose()
                     End Try
@@ -932,7 +934,7 @@ Module m_Functions
             End Using
             Return ""
         Catch ex As Exception
-            Return ""
+            Return ex.Message
         End Try
 
     End Function
@@ -1077,7 +1079,7 @@ Module m_Functions
 
                             ' Removes the local rows for the same subject and forestries first, so
                             ' re-importing a file replaces its rows instead of adding copies.
-                            strQuery = "DELETE FROM  " & listTables(index) & " WHERE КодСубъектаРФ =? AND КодЛесничества IN (" & sqlDel & ")"
+                            strQuery = "DELETE FROM  " & listTables(index) & " WHERE КодСубъектаРФ =? AND КодЛесничества" & IIf(listTables(index) = "Аукционы", "", "Аук") & " IN (" & sqlDel & ")"
                             cmd.CommandText = strQuery
                             УстановитьПараметры(cmd, (New Object() {codeSub}).Concat(lstCd.Cast(Of Object)()).ToArray())
                             numExists = cmd.ExecuteNonQuery()
@@ -1128,7 +1130,9 @@ Module m_Functions
                     Catch ex As Exception
                         flagIsError = True
                         MsgBox(ex.Message)
-                        If strError.Length > 0 Then WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "Ошибка:", "".PadLeft(11, " "c), strError))
+                        WriterTXT(fileProtocol, String.Format("{0}{1}{2}", "Ошибка:", "".PadLeft(11, " "c), ex.Message))
+                        lstbox_Files.Items(indexFl) = "(ошибка) " + lstbox_Files.Items(indexFl)
+                        Continue For
                     End Try
                 End Using
                 Application.DoEvents()

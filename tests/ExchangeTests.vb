@@ -8,6 +8,13 @@ Public Class ExchangeTests
              "VALUES ('2019', '2', ?, '01', '2019-03-25 00:00:00', '12', '01', 1, '1', 100, 1, 1, 1.2, ?, ?)", codeSub, features, applicants)
     End Sub
 
+    ''' <summary>A combined auction's lot, in a forestry that has no auction of its own in the file.</summary>
+    Private Shared Sub AddCombinedAuctionLot(codeSub As String, price As Double)
+        Rows("INSERT INTO Аукционы VALUES ('2019', '2', ?, '00', '2019-04-10 00:00:00', '5', '2')", codeSub)
+        Rows("INSERT INTO Лоты (Год, Период, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, КодПризнака, Объём, Цена_нач_ставка_лот, Цена_начальная_лот, Цена_аукциона_лот, КодОсобенностей, КолЗаявителей) " &
+             "VALUES ('2019', '2', ?, '00', '2019-04-10 00:00:00', '5', '02', 2, '1', 100, 1, 1, ?, '02', 2)", codeSub, price)
+    End Sub
+
     <Fact>
     Public Sub ControlReportsNoAuctionsErrorsAndNoErrors()
         RunUi(Sub()
@@ -49,6 +56,7 @@ Public Class ExchangeTests
                   For Each codeSub In {"29", "47"}
                       main = Configured(codeSub, "00")
                       AddAuctionWithLot(codeSub, "02", 2)
+                      AddCombinedAuctionLot(codeSub, 9)
                       main.btn_Экспорт.PerformClick()
                       Dim zip = Path.Combine(archive, "БД_13_ОИП_2_5.0_" & main.cmbox_Субъект.Text & "_2019_12 месяцев.dat.zip")
                       Using src = File.OpenRead(zip), gz As New GZipStream(src, CompressionMode.Decompress), dst = File.Create(Path.Combine(upload, codeSub & ".dat"))
@@ -58,6 +66,8 @@ Public Class ExchangeTests
                   Assert.False(File.Exists(Параметры.fileEmptyData))
 
                   main = Configured("47", "00")
+                  ' an older copy of the combined auction's lot is replaced by the file's
+                  AddCombinedAuctionLot("47", 7)
                   ' the three folder buttons open their folders without a complaint
                   For Each btn In {main.btn_OpenFolderExport, main.btn_OpenFolderImport, main.btn_OpenFolderDocuments}
                       btn.PerformClick()
@@ -76,6 +86,7 @@ Public Class ExchangeTests
                   Assert.Equal({"(ошибка) 29.dat", "(успешно) 47.dat"}, imp.lstbox_Files.Items.Cast(Of String).OrderBy(Function(s) s).ToArray())
                   Assert.Equal(1, Rows("SELECT * FROM Аукционы WHERE КодСубъектаРФ='47' AND Аукцион_Номер='12'").Rows.Count)
                   Assert.Equal(1, Rows("SELECT * FROM Лоты WHERE КодСубъектаРФ='47' AND Лот_Номер=1").Rows.Count)
+                  Assert.Equal(9.0, Rows("SELECT Цена_аукциона_лот FROM Лоты WHERE КодЛесничестваАук='00'").Rows.Cast(Of DataRow).Single()(0))
                   Assert.Contains("29.dat", File.ReadAllText(Параметры.fileProtocol, Text.Encoding.GetEncoding(1251)))
                   Assert.Contains("Импорт завершен", Messages.Last())
               End Sub)

@@ -78,9 +78,29 @@ Public Class LotTests
                   ClickCell(lots.dtGrid, "btnDelete", rowOf(9))
                   Assert.Equal(3, Rows("SELECT * FROM Лоты").Rows.Count)
 
+                  ' a combined auction with a lot in each of two forestries
+                  Rows("INSERT INTO Аукционы VALUES ('2019', '2', '47', '00', '2019-06-03 00:00:00', '8', '1-2')")
+                  For Each les In {"01", "02"}
+                      Rows("INSERT INTO Лоты (Год, Период, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, КодПризнака) " &
+                           "VALUES ('2019', '2', '47', '00', '2019-06-03 00:00:00', '8', ?, ?, '1')", les, CInt(les))
+                  Next
                   lots.btn_Close.PerformClick()
                   Assert.Equal("1-2, 5", auk.dtGrid.Rows(0).Cells("ПереченьЛотов").Value)
                   Assert.Equal(3, Messages.Count)
+
+                  ' the forestry picked in the lots list stays applied after a delete, and deleting
+                  ' the auction's last lot empties its list
+                  auk.cmb_Лесничество.ComboBox.SelectedItem = auk.cmb_Лесничество.ComboBox.Items.Cast(Of Object).First(Function(i) i(1).ToString = "00")
+                  ClickCell(auk.dtGrid, "btnLots", 0)
+                  lots = OpenForm(Of frmЛоты)()
+                  For Each les In {"01", "02"}
+                      lots.cmb_Лесничество.ComboBox.SelectedItem = lots.cmb_Лесничество.ComboBox.Items.Cast(Of Object).First(Function(i) i(1).ToString = les)
+                      Answers.Enqueue(DialogResult.Yes)
+                      ClickCell(lots.dtGrid, "btnDelete", 0)
+                      Assert.Equal(0, lots.dtGrid.Rows.Count)
+                  Next
+                  lots.btn_Close.PerformClick()
+                  Assert.Equal("", auk.dtGrid.Rows(0).Cells("ПереченьЛотов").Value)
               End Sub)
     End Sub
 End Class

@@ -47,6 +47,15 @@ Public Class ReportTests
                       Assert.Equal(Rows("SELECT НаименованиеЛесничества FROM Словарь_Лесничеств WHERE КодСубъектаРФ=? AND КодЛесничества='01'", codeSub).Rows(0)(0), Cell(t3, 17, 2))
                       Assert.All(Messages, Sub(m) Assert.Contains("Файл сохранён", m))
                   Next
+
+                  ' a forestry's table 2 gives a lot's average minimum rate from its price by rates
+                  Dim district = Configured("29", "01")
+                  Rows("INSERT INTO Аукционы VALUES ('2019', '2', '29', '01', '2019-03-25 00:00:00', '12', '1')")
+                  Rows("INSERT INTO Лоты (Год, Период, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, КодПризнака, Объём, Цена_нач_ставка_лот, Цена_начальная_лот, КодОсобенностей) " &
+                       "VALUES ('2019', '2', '29', '01', '2019-03-25 00:00:00', '12', '01', 1, '1', 100, 5, 6, '02')")
+                  district.btn_ВыходныеДокументы.PerformClick()
+                  Dim t2district = Sheet(Path.Combine(Application.StartupPath, "Выходные_документы", Now.Year & "_" & Now.Month & "_" & Now.Day, "13-ОИП_Таблица_2_2_2019_29_01.xls"))
+                  Assert.Equal({"1", "50"}, {Cell(t2district, 17, 1), Cell(t2district, 17, 25)})
               End Sub)
     End Sub
 End Class
