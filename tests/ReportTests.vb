@@ -15,6 +15,7 @@ Public Class ReportTests
     <Fact>
     Public Sub TablesTwoAndThreeAreWrittenForTheSubject()
         RunUi(Sub()
+                  Dim folder = Path.Combine(Application.StartupPath, "Выходные_документы", Now.Year & "_" & Now.Month & "_" & Now.Day)
                   For Each codeSub In {"47", "29"}
                       Dim main = Configured(codeSub, "00")
                       Rows("INSERT INTO Аукционы VALUES ('2019', '2', ?, '01', '2019-03-25 00:00:00', '12', '1-2')", codeSub)
@@ -26,7 +27,6 @@ Public Class ReportTests
                           Rows("INSERT INTO Лоты (Год, Период, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, Договор_Количество, Площадь_га, Объём, Объём_дровяной, Плата_договор, Плата_ставка) " &
                                "VALUES ('2019', '2', ?, ?, '2008-01-01 00:00:00', '0', ?, 0, 3, 1.5, 20, 5, 2, 1.5)", codeSub, les, les)
                       Next
-                      Dim folder = Path.Combine(Application.StartupPath, "Выходные_документы", Now.Year & "_" & Now.Month & "_" & Now.Day)
                       If Directory.Exists(folder) Then Directory.Delete(folder, True)
                       ' a second run on the same day replaces the reports
                       main.btn_ВыходныеДокументы.PerformClick()
@@ -54,7 +54,7 @@ Public Class ReportTests
                   Rows("INSERT INTO Лоты (Год, Период, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, КодПризнака, Объём, Цена_нач_ставка_лот, Цена_начальная_лот, КодОсобенностей) " &
                        "VALUES ('2019', '2', '29', '01', '2019-03-25 00:00:00', '12', '01', 1, '1', 100, 5, 6, '02')")
                   district.btn_ВыходныеДокументы.PerformClick()
-                  Dim t2district = Sheet(Path.Combine(Application.StartupPath, "Выходные_документы", Now.Year & "_" & Now.Month & "_" & Now.Day, "13-ОИП_Таблица_2_2_2019_29_01.xls"))
+                  Dim t2district = Sheet(Path.Combine(folder, "13-ОИП_Таблица_2_2_2019_29_01.xls"))
                   Assert.Equal({"1", "50"}, {Cell(t2district, 17, 1), Cell(t2district, 17, 25)})
               End Sub)
     End Sub
