@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports System.IO
 Partial Module L_Аналитика
     ''' <summary>
-    ''' Fills one workbook from each template in namaFile, one sheet per entry of prMod, and saves
+    ''' Fills one workbook from each template in nameFiles, one sheet per entry of prMod, and saves
     ''' it to the dated output folder. It stops with a message if a template is missing or the
     ''' selection has no contracts.
     ''' </summary>
@@ -19,7 +19,7 @@ Partial Module L_Аналитика
                 Dim nStr As Integer = 4
                 Dim nStr1 As Integer = 0
                 Dim sExcelFile As String
-                Dim namaFile As New List(Of String)
+                Dim nameFiles As New List(Of String)
                 Dim prMod As New List(Of String)
                 Dim st As New List(Of Integer)
                 Dim iRow, iCol As Integer
@@ -39,7 +39,7 @@ Partial Module L_Аналитика
                     conn.Close()
                     Exit Sub
                 End If
-                namaFile.Add("Сведения о договорах_субъект")
+                nameFiles.Add("Сведения о договорах_субъект")
                 ' prMod, st and the right-type code must stay in step. The position plus one is
                 ' the КодВидПраваПользования code ('1' Аренда, '2' ПБП, '3' БП). st holds the
                 ' first data row of that sheet.
@@ -50,10 +50,10 @@ Partial Module L_Аналитика
                 st.Add(5)
                 st.Add(5)
 
-                For iFile As Integer = 0 To namaFile.Count - 1
-                    sExcelFile = myPath + "\Шаблоны\" + namaFile(iFile) + ".xlsx"
+                For iFile As Integer = 0 To nameFiles.Count - 1
+                    sExcelFile = myPath + "\Шаблоны\" + nameFiles(iFile) + ".xlsx"
                     If Dir(sExcelFile) = "" Then
-                        MsgBox("В текущей директории не найден файл шаблона " + namaFile(iFile) + ".xlsx")
+                        MsgBox("В текущей директории не найден файл шаблона " + nameFiles(iFile) + ".xlsx")
                         Exit Sub
                     End If
                 Next
@@ -142,8 +142,8 @@ Partial Module L_Аналитика
 
                 myExcel = CreateObject("Excel.Application")
 
-                For iFile As Integer = 0 To namaFile.Count - 1
-                    sExcelFile = myPath + "\Шаблоны\" + namaFile(iFile) + ".xlsx"
+                For iFile As Integer = 0 To nameFiles.Count - 1
+                    sExcelFile = myPath + "\Шаблоны\" + nameFiles(iFile) + ".xlsx"
 
                     Параметры.myWB = myExcel.Workbooks.Open(filename:=sExcelFile)
                     For icol1 = 0 To prMod.Count - 1
@@ -153,7 +153,7 @@ Partial Module L_Аналитика
                         Параметры.myWS.select()
 
                         L_Выполнение_ПБ.Show()
-                        L_Выполнение_ПБ.LabelFile.Text = "Заполнение файла " + namaFile(iFile)
+                        L_Выполнение_ПБ.LabelFile.Text = "Заполнение файла " + nameFiles(iFile)
                         ' The title cells exist only on the first sheet.
                         If icol1 = 0 Then
                             Параметры.myWS.cells(9, 3).value = SubName

@@ -14,7 +14,7 @@ Partial Public Class frmВводЛлот
 
 
     'загрузка формы ======================================================================================================
-    Private Sub frm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmВводЛлот_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
 
@@ -211,7 +211,7 @@ Partial Public Class frmВводЛлот
     End Sub
 
     '=======================================================================================================================
-    Private Sub Price2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Z.KeyPress, cmbox_INN.KeyPress, txtbox_NumLot.KeyPress, txtbox_КолвоЕлей.KeyPress
+    Private Sub Integer_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Z.KeyPress, cmbox_INN.KeyPress, txtbox_NumLot.KeyPress, txtbox_КолвоЕлей.KeyPress
         ' Only Enter (13), Backspace (8) and digits get through; commas, points and spaces are
         ' dropped.
         If Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar) Then
@@ -223,7 +223,7 @@ Partial Public Class frmВводЛлот
     ''' </summary>
     Private Sub Decimal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Kozvl1.KeyPress, txtbox_Kozvl2.KeyPress, txtbox_Kozvl3.KeyPress, txtbox_Kozvl4.KeyPress, txtbox_Sqrl.KeyPress, txtbox_Объем1.KeyPress, txtbox_Объем2.KeyPress, txtbox_ОбъемЕлей.KeyPress, txtbox_Цена1.KeyPress, txtbox_Цена2.KeyPress, txtbox_Цена3.KeyPress
         If e.KeyChar = "," AndAlso Not sender.Text.Contains(",") Then Exit Sub
-        Price2_KeyPress(sender, e)
+        Integer_KeyPress(sender, e)
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -380,21 +380,21 @@ Partial Public Class frmВводЛлот
                     adp.Fill(ds, "Организации")
                 End Using
 
-                Dim orgtrList = (From r_ In ds.Tables("Организации") Select r_.Field(Of String)("Договор_Организация")).ToArray
-                Dim ditinOrg = (From r_ In orgtrList Select r_).Distinct.ToArray
+                Dim orgList = (From r_ In ds.Tables("Организации") Select r_.Field(Of String)("Договор_Организация")).ToArray
+                Dim distinctOrg = (From r_ In orgList Select r_).Distinct.ToArray
 
                 cmbox_Org.Items.Clear()
-                cmbox_Org.Items.AddRange(ditinOrg)
+                cmbox_Org.Items.AddRange(distinctOrg)
 
                 Using adp As New OleDb.OleDbDataAdapter("SELECT DISTINCT Договор_ИНН FROM Лоты WHERE (((Лоты.Договор_ИНН) Is Not Null));", cn)
                     adp.Fill(ds, "ИНН")
                 End Using
 
-                Dim inList = (From r_ In ds.Tables("ИНН") Select r_.Field(Of String)("Договор_ИНН")).ToArray
-                Dim ditinIn = (From r_ In inList Select r_).Distinct.ToArray
+                Dim innList = (From r_ In ds.Tables("ИНН") Select r_.Field(Of String)("Договор_ИНН")).ToArray
+                Dim distinctInn = (From r_ In innList Select r_).Distinct.ToArray
 
                 cmbox_INN.Items.Clear()
-                cmbox_INN.Items.AddRange(ditinIn)
+                cmbox_INN.Items.AddRange(distinctInn)
 
             Catch ex As Exception
                 MsgBox(Err.Number & ": " & ex.Message)

@@ -198,7 +198,7 @@ Public Class frmГлавная
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btn_OpenFolderDocuments.Click
+    Private Sub btn_OpenFolderDocuments_Click(sender As Object, e As EventArgs) Handles btn_OpenFolderDocuments.Click
         ' The designer sets Tag "2" on this button. A non-empty result is shown as an error.
         Dim result As String = m_Functions.m_OpenFolder(sender.Tag)
         If result <> "" Then

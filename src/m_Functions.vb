@@ -41,8 +41,8 @@ Module m_Functions
             Using conn As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
                 conn.Open()
                 ' Auction number '0' rows are left alone. Errors are swallowed.
-                Dim tringCmd As String = "UPDATE Лоты SET Цена_аукциона_лот = 0 WHERE ДоговорДата Is Null AND Аукцион_Номер<>'0' AND Цена_аукциона_лот <> 0"
-                Dim cmd As New OleDb.OleDbCommand(tringCmd, conn)
+                Dim strCmd As String = "UPDATE Лоты SET Цена_аукциона_лот = 0 WHERE ДоговорДата Is Null AND Аукцион_Номер<>'0' AND Цена_аукциона_лот <> 0"
+                Dim cmd As New OleDb.OleDbCommand(strCmd, conn)
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
@@ -144,11 +144,11 @@ Module m_Functions
     End Function
 
     ''' <summary>
-    ''' Checks the taxpayer number's check digits and returns False with a message in errMsq. A
+    ''' Checks the taxpayer number's check digits and returns False with a message in errMsg. A
     ''' 10-digit number has one check digit and a 12-digit number has two. Example: for 123456789
     ''' the weighted sum is 279, 279 mod 11 = 4 and 4 mod 10 = 4, so "1234567894" passes.
     ''' </summary>
-    Public Function CheckINN(ByVal txtINN As String, ByRef errMsq As String) As Boolean
+    Public Function CheckINN(ByVal txtINN As String, ByRef errMsg As String) As Boolean
         Dim Key1_ENT() As Integer = {2, 4, 10, 3, 5, 9, 4, 6, 8}
         Dim Key1_IND() As Integer = {7, 2, 4, 10, 3, 5, 9, 4, 6, 8}
         Dim Key2_IND() As Integer = {3, 7, 2, 4, 10, 3, 5, 9, 4, 6, 8}
@@ -156,21 +156,21 @@ Module m_Functions
         Dim Summa2 As Integer
         Dim I As Byte
 
-        errMsq = ""
+        errMsg = ""
         If txtINN = "" Then
-            errMsq = "ИНН не введен!"
+            errMsg = "ИНН не введен!"
             CheckINN = False
             Exit Function
         End If
 
         If Not IsNumeric(txtINN) Then
-            errMsq = "ИНН введен не корректно!"
+            errMsg = "ИНН введен не корректно!"
             CheckINN = False
             Exit Function
         End If
 
         If Len(txtINN) <> 10 And Len(txtINN) <> 12 Then
-            errMsq = "Количество символов в ИНН не соответствует допустимому (10 или 12 символов)"
+            errMsg = "Количество символов в ИНН не соответствует допустимому (10 или 12 символов)"
             CheckINN = False
             Exit Function
         End If
@@ -205,7 +205,7 @@ Module m_Functions
             CheckINN = IIf(strINN_LST(10) = Summa1 And strINN_LST(11) = Summa2, True, False)
         End If
         If CheckINN = False Then
-            errMsq = "Неверный ИНН"
+            errMsg = "Неверный ИНН"
         End If
         Return CheckINN
     End Function
@@ -891,8 +891,8 @@ Module m_Functions
                     ' one column per distinct lot number. That is why the scan below starts at
                     ' column 5.
                     cmd.CommandText = "TRANSFORM First(Лот_Номер) AS FstЛотНомер SELECT Год, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер FROM Лоты GROUP BY Год, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер PIVOT Лот_Номер"
-                    Dim datarder As OleDb.OleDbDataReader = cmd.ExecuteReader()
-                    tblMy.Load(datarder)
+                    Dim dataReader As OleDb.OleDbDataReader = cmd.ExecuteReader()
+                    tblMy.Load(dataReader)
 
                     For i As Integer = 0 To tblMy.Rows.Count - 1
                         SQL_Select = ""
@@ -1228,27 +1228,27 @@ Module m_Functions
     Public Sub СоздатьПересФайл(ByVal nameSub As String, ByVal nameLes As String, ByVal Period As String)
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim nameFileZaip As String = "БД_13_ОИП_2_" & Version & "_" & nameSub & IIf(Trim(nameLes) <> "(Все)", "_" & nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text.ToString() & "_" & frmГлавная.cmbox_ПериодR.Text.ToString()
+            Dim nameFileZip As String = "БД_13_ОИП_2_" & Version & "_" & nameSub & IIf(Trim(nameLes) <> "(Все)", "_" & nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text.ToString() & "_" & frmГлавная.cmbox_ПериодR.Text.ToString()
             Dim folder As String = Application.StartupPath & "\АрхивыДляПересылки\"
 
             ' Double quotes are not allowed in Windows file names.
-            nameFileZaip = nameFileZaip.Replace(Chr(34), "")
+            nameFileZip = nameFileZip.Replace(Chr(34), "")
 
             ' File.Copy does not overwrite, so an old package is removed first. A folder with that
             ' name would make the copy fail, hence the check below.
-            If File.Exists(folder & nameFileZaip & ".dat") Then File.Delete(folder & nameFileZaip & ".dat")
-            If Directory.Exists(folder & nameFileZaip & ".dat") Then
-                MsgBox("В папке АрхивыДляПересылки есть ПАПКА с именем " & folder & nameFileZaip & ".dat" & vbNewLine &
+            If File.Exists(folder & nameFileZip & ".dat") Then File.Delete(folder & nameFileZip & ".dat")
+            If Directory.Exists(folder & nameFileZip & ".dat") Then
+                MsgBox("В папке АрхивыДляПересылки есть ПАПКА с именем " & folder & nameFileZip & ".dat" & vbNewLine &
                     "Удалите ее и снова попробуйте создать архив для пересылки", vbExclamation, "Ошибка")
                 Return
             End If
-            File.Copy(strBD, folder & nameFileZaip & ".dat")
+            File.Copy(strBD, folder & nameFileZip & ".dat")
 
             ' Writes name.dat.zip next to the copy. The copy itself is deleted afterwards.
-            Compress(folder & nameFileZaip & ".dat")
-            File.Delete(folder & nameFileZaip & ".dat")
+            Compress(folder & nameFileZip & ".dat")
+            File.Delete(folder & nameFileZip & ".dat")
             MsgBox("Создан транспортный файл " & vbNewLine &
-                   nameFileZaip & ".mdb.zip" & vbNewLine &
+                   nameFileZip & ".mdb.zip" & vbNewLine &
                    " и помещен в папку АрхивыДляПересылки", vbInformation, "Выполнено")
 
         Catch ex As Exception
@@ -1280,7 +1280,7 @@ Module m_Functions
     ''' Rebuilds с_Контроль from the check queries, then writes a text report grouped by forestry
     ''' and auction and opens it. It returns "" or an error message.
     ''' </summary>
-    Public Function m_ЗаполнитьКонтроль(Optional ByVal msqShow As Boolean = True) As String
+    Public Function m_ЗаполнитьКонтроль(Optional ByVal msgShow As Boolean = True) As String
         ' Each INSERT adds rows with its own error code. Price checks compare 1000 × start rate
         ' per unit against the maximum reference price times the yearly coefficient for
         ' с_Вход.Год. Rows with zero count or volume are excluded from those checks.
@@ -1315,7 +1315,7 @@ Module m_Functions
                 ' Returns before the DELETE in listQuery runs, so with no auctions the previous
                 ' rows of с_Контроль remain.
                 If cmd.ExecuteScalar = 0 Then
-                    If msqShow Then MsgBox("В базе нет аукционов для контроля", vbInformation, "Контроль")
+                    If msgShow Then MsgBox("В базе нет аукционов для контроля", vbInformation, "Контроль")
                     Return ""
                 End If
 
@@ -1387,7 +1387,7 @@ Module m_Functions
                     End If
                     Process.Start(file_ОшибокКонтроля)
                 Else
-                    If msqShow Then MsgBox("Нет ошибок.", vbInformation, "Контроль")
+                    If msgShow Then MsgBox("Нет ошибок.", vbInformation, "Контроль")
                 End If
                 Return ""
             Catch ex As Exception
@@ -1498,8 +1498,8 @@ Module m_Functions
                                     dateConvert(dateAukc), numAuk)
                         УстановитьПараметры(cmd, numAuk)
 
-                        Dim datarder As OleDb.OleDbDataReader = cmd.ExecuteReader()
-                        tblMy.Load(datarder)
+                        Dim dataReader As OleDb.OleDbDataReader = cmd.ExecuteReader()
+                        tblMy.Load(dataReader)
                         ' Field(Of Short) requires Лот_Номер to be a 16-bit integer column with no
                         ' nulls.
                         Dim query_ As List(Of Short) = (From r As DataRow In tblMy.AsEnumerable()
