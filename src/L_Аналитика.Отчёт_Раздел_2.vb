@@ -4,13 +4,11 @@ Partial Module L_Аналитика
 		Using cnn As New OleDbConnection(String.Format(strConnBD, strBD))
 			Try
 				cnn.Open()
-				Dim tmpSt As String
 
 				Dim nn As Integer = 0
 				Dim numWS As Integer = 2
 				Dim ow As Integer = 0
 				Dim i1 As Integer = 0
-				Dim nPos As Integer
 				Dim i2 As Integer
 				Dim myCMD As OleDbCommand
 

@@ -8,12 +8,11 @@ Partial Module L_Аналитика
                 CnT.Open()
                 Dim lCol As Integer = 0
                 Dim lRow As Integer = 2
-                Dim a, n As Integer
+                Dim n As Integer
                 Dim RowTable As Integer
                 Dim nc As Integer
                 Dim ia_row As Integer = 0
                 Dim iA2_row As Integer = 0
-                Dim strFormulaRC As String
                 Dim f As Object
                 Dim myNewDirPath As String = System.IO.Directory.GetCurrentDirectory()
                 Dim FileShablon, FileNew, FileSaveNew As String

@@ -7,7 +7,6 @@ Partial Module L_Аналитика
                 Dim i, j As Integer ' i - счетчик наименований
                 Dim numcols As Integer = 0 'количество колонок
                 Dim rowIns As Integer = 2 'строка для вставки
-                Dim xl_iК, xl_iС, xl_iСтр As Integer
                 Dim sCurDir As String = System.IO.Directory.GetCurrentDirectory()
                 Dim myXL As Object
                 Dim myStr As String = "" 'текущая строка отчёта

@@ -8,7 +8,7 @@ Partial Module L_Аналитика
                 Dim rowTitle As Integer = 2
                 Dim n_strt As Integer = 0
                 Dim TFiles As Integer = 0
-                Dim I, N As Integer
+                Dim N As Integer
                 Dim currentDir As String = System.IO.Directory.GetCurrentDirectory()
                 Dim CMyObjExcel
                 Dim strOUT As String = ""

@@ -6,7 +6,7 @@ Module L_Аналитика
         Using cnn = New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 cnn.Open()
-                Dim iRow, iStrTab, j, k, i, bRow, bStrTab As Integer
+                Dim iRow, iStrTab, j, k, bStrTab As Integer
                 Dim app As Object
                 Dim iCountRows As Integer
                 Dim ny As String = ""

@@ -1,5 +1,3 @@
-Imports ADODB
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmВводЛлот
     Inherits System.Windows.Forms.Form

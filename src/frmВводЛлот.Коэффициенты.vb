@@ -14,22 +14,22 @@ Partial Public Class frmВводЛлот
         Dim ValKoz4 = CDec(0)
         'если цена заполнена не пустой строкой, нулем и является числом
         Dim intotal As Integer = 0
-        If txtbox_Kozvl1.Text.ToString <> "" AndAlso IsNumeric(txtbox_Kozvl1.Text.ToString) AndAlso Not CDec(txtbox_Kozvl1.Text.ToString) = "0" Then
-            Decimal.TryParse(txtbox_Kozvl1.Text.ToString, ValKoz1)
+        If txtbox_Kozvl1.Text <> "" AndAlso IsNumeric(txtbox_Kozvl1.Text) AndAlso Not CDec(txtbox_Kozvl1.Text) = "0" Then
+            Decimal.TryParse(txtbox_Kozvl1.Text, ValKoz1)
             ' Counted coefficients each subtract 1 later; empty or zero boxes add nothing, so they
             ' act as a neutral 1.
             intotal += 1
         End If
-        If txtbox_Kozvl2.Text.ToString <> "" AndAlso IsNumeric(txtbox_Kozvl2.Text.ToString) AndAlso Not CDec(txtbox_Kozvl2.Text.ToString) = "0" Then
-            Decimal.TryParse(txtbox_Kozvl2.Text.ToString, ValKoz2)
+        If txtbox_Kozvl2.Text <> "" AndAlso IsNumeric(txtbox_Kozvl2.Text) AndAlso Not CDec(txtbox_Kozvl2.Text) = "0" Then
+            Decimal.TryParse(txtbox_Kozvl2.Text, ValKoz2)
             intotal += 1
         End If
-        If txtbox_Kozvl3.Text.ToString <> "" AndAlso IsNumeric(txtbox_Kozvl3.Text.ToString) AndAlso Not CDec(txtbox_Kozvl3.Text.ToString) = "0" Then
-            Decimal.TryParse(txtbox_Kozvl3.Text.ToString, ValKoz3)
+        If txtbox_Kozvl3.Text <> "" AndAlso IsNumeric(txtbox_Kozvl3.Text) AndAlso Not CDec(txtbox_Kozvl3.Text) = "0" Then
+            Decimal.TryParse(txtbox_Kozvl3.Text, ValKoz3)
             intotal += 1
         End If
-        If txtbox_Kozvl4.Text.ToString <> "" AndAlso IsNumeric(txtbox_Kozvl4.Text.ToString) AndAlso Not CDec(txtbox_Kozvl4.Text.ToString) = "0" Then
-            Decimal.TryParse(txtbox_Kozvl4.Text.ToString, ValKoz4)
+        If txtbox_Kozvl4.Text <> "" AndAlso IsNumeric(txtbox_Kozvl4.Text) AndAlso Not CDec(txtbox_Kozvl4.Text) = "0" Then
+            Decimal.TryParse(txtbox_Kozvl4.Text, ValKoz4)
             intotal += 1
         End If
         'если все коэф пустые то пустая строка
@@ -49,8 +49,8 @@ Partial Public Class frmВводЛлот
         If cmbox_ВидЗаготовки.SelectedItem(0).ToString <> "3" Then Exit Sub
         Dim ValKoz As Decimal = 0
         Dim ValCena1 As Decimal = 0
-        If txtbox_Цена1.Text.ToString <> "0" Or txtbox_Цена1.Text.ToString <> "" Then Decimal.TryParse(txtbox_Цена1.Text.ToString, ValCena1)
-        If txtbox_Kozvl.Text.ToString <> "0" Or txtbox_Kozvl.Text.ToString <> "" Then Decimal.TryParse(txtbox_Kozvl.Text.ToString, ValKoz)
+        If txtbox_Цена1.Text <> "0" Or txtbox_Цена1.Text <> "" Then Decimal.TryParse(txtbox_Цена1.Text, ValCena1)
+        If txtbox_Kozvl.Text <> "0" Or txtbox_Kozvl.Text <> "" Then Decimal.TryParse(txtbox_Kozvl.Text, ValKoz)
         ' Minimum delivery price is the combined coefficient times Цена1, rounded to 5 places: 1.1
         ' × 100 = 110. Text that fails to parse leaves its value at 0, so the result becomes 0.
         txtbox_Цена2.Text = CStr(Math.Round(ValKoz * ValCena1, 5))

@@ -29,9 +29,9 @@ Public Class frmГлавная
             m_Functions.m_ЧистимИтогАукционПриНет()
 
         Catch ex As MyException
-            MsgBox("Ошибка: " & ex.Message.ToString)
+            MsgBox("Ошибка: " & ex.Message)
         Catch ex As Exception
-            MsgBox("Ошибка: " & ex.Message.ToString)
+            MsgBox("Ошибка: " & ex.Message)
         End Try
 
 
@@ -69,8 +69,8 @@ Public Class frmГлавная
 
     Private Sub btn_Договоры_Click(sender As Object, e As EventArgs) Handles btn_Договоры1.Click, btn_Договоры2.Click
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        Параметры.nameSub = cmbox_Субъект.Text.ToString
-        Параметры.nameLes = cmbox_Лесничество.Text.ToString
+        Параметры.nameSub = cmbox_Субъект.Text
+        Параметры.nameLes = cmbox_Лесничество.Text
 
         m_Functions.m_ПочиститьОбновить("")
 
@@ -151,7 +151,7 @@ Public Class frmГлавная
         ' When there is data, the transfer file is built and any leftover empty-data notice is
         ' deleted. When there is none, the notice is written and opened instead.
         If m_Functions.m_ПроверкаНаДанные() Then
-            m_Functions.СоздатьПересФайл(cmbox_Субъект.Text.ToString, cmbox_Лесничество.Text.ToString, cmbox_ПериодR.Text.ToString)
+            m_Functions.СоздатьПересФайл(cmbox_Субъект.Text, cmbox_Лесничество.Text, cmbox_ПериодR.Text)
             If File.Exists(Параметры.fileEmptyData) Then File.Delete(Параметры.fileEmptyData)
         Else
             ' For period "1" and year Y the text reads "за 1е полугодие Y года". For any other

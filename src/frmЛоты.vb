@@ -272,7 +272,6 @@ Public Class frmЛоты
         Dim strSel_ As String
         Dim listLots As List(Of Short)
         Dim listLotsStr As String
-        Dim strUpd As String
         Dim cmd3 As OleDbCommand
         Using strConn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try

@@ -1,4 +1,3 @@
-Imports ADODB
 Imports System.IO
 Imports System.Text
 Imports System.Threading
@@ -41,8 +40,7 @@ Module m_Functions
             Using conn As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
                 conn.Open()
                 ' Auction number '0' rows are left alone. Errors are swallowed.
-                Dim strCmd As String = "UPDATE Лоты SET Цена_аукциона_лот = 0 WHERE ДоговорДата Is Null AND Аукцион_Номер<>'0' AND Цена_аукциона_лот <> 0"
-                Dim cmd As New OleDb.OleDbCommand(strCmd, conn)
+                Dim cmd As New OleDb.OleDbCommand("UPDATE Лоты SET Цена_аукциона_лот = 0 WHERE ДоговорДата Is Null AND Аукцион_Номер<>'0' AND Цена_аукциона_лот <> 0", conn)
                 cmd.ExecuteNonQuery()
             End Using
         Catch ex As Exception
@@ -56,9 +54,8 @@ Module m_Functions
     Public Function m_взятьВходНастройки() As Boolean
         Try
             Using conn As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
-                Dim queryGetSet As String = query_GetSet
                 conn.Open()
-                Dim cmd As New OleDb.OleDbCommand(queryGetSet, conn)
+                Dim cmd As New OleDb.OleDbCommand(query_GetSet, conn)
                 Dim rd As OleDb.OleDbDataReader = cmd.ExecuteReader
                 If rd.HasRows Then
                     rd.Read()
@@ -104,8 +101,7 @@ Module m_Functions
     ''' text by the current culture, so that culture must print day-first with two-digit fields.
     ''' </summary>
     Public Function dateConvert(ByVal dt_ As String) As String
-        Dim dtconv As String = String.Format("#{0}/{1}/{2}#", Mid(dt_, 4, 2), Mid(dt_, 1, 2), Mid(dt_, 7, 4))
-        Return dtconv
+        Return String.Format("#{0}/{1}/{2}#", Mid(dt_, 4, 2), Mid(dt_, 1, 2), Mid(dt_, 7, 4))
     End Function
 
     ''' <summary>
@@ -186,7 +182,7 @@ Module m_Functions
             Next I
             Summa1 = (Summa1 Mod 11) Mod 10
             ' The 10th digit must equal (weighted sum of the first nine mod 11) mod 10.
-            CheckINN = IIf(strINN_LST(9) = Summa1, True, False)
+            CheckINN = strINN_LST(9) = Summa1
         Else
             Summa1 = 0
             For I = 1 To 10
@@ -202,7 +198,7 @@ Module m_Functions
             Next I
             Summa2 = Summa2 Mod 11 Mod 10
             ' Both the 11th and 12th digits must match for a 12-digit number.
-            CheckINN = IIf(strINN_LST(10) = Summa1 And strINN_LST(11) = Summa2, True, False)
+            CheckINN = strINN_LST(10) = Summa1 And strINN_LST(11) = Summa2
         End If
         If CheckINN = False Then
             errMsg = "Неверный ИНН"
@@ -377,7 +373,7 @@ Module m_Functions
             End Using
         End If
         ' The working panels open only when both year and period are set.
-        m_ДоступнФормы(param, IIf(codePeriod <> "" And codeYear <> "", True, False))
+        m_ДоступнФормы(param, codePeriod <> "" And codeYear <> "")
     End Sub
 
     Public Sub ИзменитьПериод(ByVal param1 As String, ByVal param2 As String, Optional ByVal mode As Boolean = True)
@@ -601,10 +597,8 @@ Module m_Functions
     Public Sub m_ОбновитьСловари()
         Dim dictSheetsAndTables As Dictionary(Of String, String) = New Dictionary(Of String, String) _
             From {{"2", "Словарь_СубъектовРФ"}, {"1", "Словарь_Лесничеств"}}
-        Dim tmpDapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter
         Dim tmpQuery As String = ""
         Dim oldName As String
-        Dim cnt As Integer
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -659,8 +653,6 @@ Module m_Functions
                                     ' empty cells become "".
                                     values.Add(IIf(tblMy.Columns(index).ColumnName.ToString().Contains("Дата") And row_(index).ToString = "", DBNull.Value, row_(index).ToString))
                                 Next
-
-                                Dim strQuery As String = String.Format("INSERT INTO {0} ({1}) VALUES ({2})", oldName, columnsName, tmpQuery.Substring(1))
 
                                 cmd.CommandText = String.Format("INSERT INTO {0} ({1}) VALUES ({2})", oldName, columnsName, tmpQuery.Substring(1))
                                 УстановитьПараметры(cmd, values.ToArray())
@@ -954,17 +946,12 @@ Module m_Functions
         Dim indexFl As Integer
 
         'переменные для импорта данных в БД
-        Dim listLeses As Dictionary(Of String, String) = New Dictionary(Of String, String)
         Dim tmpLes As String = ""
         Dim tmpTextLes As String = ""
 
         Dim listTables As New List(Of String) From {"Аукционы", "Лоты"}
         Dim strQuery As String = ""
-        Dim oldLes As String
-        Dim strTable As String
         Dim sqlDel As String
-        Dim ds As New DataSet
-        Dim sqlInFrom As String
         ' Holds the current forestry. '00' means the whole subject.
         Dim tmpLesOsn As String = codeLes
         Dim numExists As Integer = 0
@@ -1065,7 +1052,6 @@ Module m_Functions
                             sqlDel = ""
                             numExists = 0
                             Dim tbl As DataTable
-                            Dim adapter1 As OleDb.OleDbDataAdapter
                             Using adapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(strQuery, connTmp)
                                 tbl = New DataTable("tmp")
                                 adapter.Fill(tbl)
@@ -1228,7 +1214,7 @@ Module m_Functions
     Public Sub СоздатьПересФайл(ByVal nameSub As String, ByVal nameLes As String, ByVal Period As String)
         Try
             Cursor.Current = Cursors.WaitCursor
-            Dim nameFileZip As String = "БД_13_ОИП_2_" & Version & "_" & nameSub & IIf(Trim(nameLes) <> "(Все)", "_" & nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text.ToString() & "_" & frmГлавная.cmbox_ПериодR.Text.ToString()
+            Dim nameFileZip As String = "БД_13_ОИП_2_" & Version & "_" & nameSub & IIf(Trim(nameLes) <> "(Все)", "_" & nameLes, "") & "_" & frmГлавная.cmbox_ГодR.Text & "_" & frmГлавная.cmbox_ПериодR.Text
             Dim folder As String = Application.StartupPath & "\АрхивыДляПересылки\"
 
             ' Double quotes are not allowed in Windows file names.
@@ -1408,7 +1394,6 @@ Module m_Functions
             Dim numAuk As String = ""
             Dim indexMin As Integer = 0
 
-            Dim sqlText As String
 
             If dtview.Columns.Contains(nameColumnCheck) Then
                 ' Takes the checked grid rows that are not already combined auctions (forestry
