@@ -212,9 +212,8 @@ Partial Public Class frmВводЛлот
 
     '=======================================================================================================================
     Private Sub Integer_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Z.KeyPress, cmbox_INN.KeyPress, txtbox_NumLot.KeyPress, txtbox_КолвоЕлей.KeyPress
-        ' Only Enter (13), Backspace (8) and digits get through; commas, points and spaces are
-        ' dropped.
-        If Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar) Then
+        ' Only Enter, Backspace and digits get through; commas, points and spaces are dropped.
+        If e.KeyChar <> ControlChars.Cr AndAlso e.KeyChar <> ControlChars.Back AndAlso Not IsNumeric(e.KeyChar) Then
             e.Handled = True
         End If
     End Sub

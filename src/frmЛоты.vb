@@ -68,14 +68,13 @@ Public Class frmЛоты
             ' The Contains check keeps the list from getting the same name again on every reload.
             If codeSub <> "47" And Not listHiddenColumns.Contains("Объём_заготовки_еловых") Then listHiddenColumns.Add("Объём_заготовки_еловых")
             strSelectt = String.Format(strSelect, convertDate(aukDate))
-            Dim strConn As New OleDbConnection(String.Format(strConnBD, strBD))
-            Using strConn
+            Using conn As New OleDbConnection(String.Format(strConnBD, strBD))
                 Try
-                    strConn.Open()
+                    conn.Open()
                     ' The old table is removed so Fill builds it anew instead of adding rows to
                     ' the previous load.
                     If ds.Tables.Contains("Лоты") Then ds.Tables.Remove("Лоты")
-                    Using da As New OleDbDataAdapter(strSelectt, strConn)
+                    Using da As New OleDbDataAdapter(strSelectt, conn)
                         ' The parameters are added in the order of the ? marks in strSelect; the
                         ' names serve only as labels.
                         da.SelectCommand.Parameters.AddWithValue("@Год", codeYear)
@@ -85,7 +84,7 @@ Public Class frmЛоты
                         da.SelectCommand.Parameters.AddWithValue("@Период", aukPer)
                         da.Fill(ds, "Лоты")
                     End Using
-                    strConn.Close()
+                    conn.Close()
                     With dtGrid
                         ' Clearing first drops the button columns of the previous load, so each
                         ' reload adds them once. Because they are added after binding, they always
@@ -273,12 +272,12 @@ Public Class frmЛоты
         Dim listLots As List(Of Short)
         Dim listLotsStr As String
         Dim cmd3 As OleDbCommand
-        Using strConn As New OleDbConnection(String.Format(strConnBD, strBD))
+        Using conn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
-                strConn.Open()
+                conn.Open()
                 Dim dt As New DataTable("ПереченьЛотов")
                 If ds.Tables.Contains("ПереченьЛотов") Then ds.Tables.Remove("ПереченьЛотов")
-                Using da As New OleDbDataAdapter(String.Format(strSel, convertDate(aukDate)), strConn)
+                Using da As New OleDbDataAdapter(String.Format(strSel, convertDate(aukDate)), conn)
                     da.SelectCommand.Parameters.AddWithValue("@Год", codeYear)
                     da.SelectCommand.Parameters.AddWithValue("@КодСубъектаРФ", codeSub)
                     da.SelectCommand.Parameters.AddWithValue("@Аукцион_Номер", aukNum)
@@ -295,7 +294,7 @@ Public Class frmЛоты
                 ' The SET value is the first ?, so @ПереченьЛотов must be added before the WHERE
                 ' parameters. КодЛесничества in Аукционы is matched with aukLes.
                 strSel_ = "UPDATE Аукционы SET ПереченьЛотов=? WHERE Год=? AND КодСубъектаРФ=? AND Аукцион_Дата={0} AND Аукцион_Номер=? AND КодЛесничества=? AND Период=?"
-                cmd3 = New OleDbCommand(String.Format(strSel_, convertDate(aukDate)), strConn)
+                cmd3 = New OleDbCommand(String.Format(strSel_, convertDate(aukDate)), conn)
                 cmd3.Parameters.AddWithValue("@ПереченьЛотов", listLotsStr)
                 cmd3.Parameters.AddWithValue("@Год", codeYear)
                 cmd3.Parameters.AddWithValue("@КодСубъектаРФ", codeSub)
@@ -303,7 +302,7 @@ Public Class frmЛоты
                 cmd3.Parameters.AddWithValue("@КодЛесничества", aukLes)
                 cmd3.Parameters.AddWithValue("@Период", aukPer)
                 cmd3.ExecuteNonQuery()
-                strConn.Close()
+                conn.Close()
                 ' This runs only after the UPDATE has executed, so a failure here is reported
                 ' while the new list is already saved.
                 parent_.m_ДаннВТаблицу()
@@ -331,15 +330,15 @@ Public Class frmЛоты
                 Dim aukLes As String = dtGrid.Rows(Indx).Cells("КодЛесничестваАук").Value
                 Dim aukDate As String = convertDate(dtGrid.Rows(Indx).Cells("Аукцион_Дата").Value.ToString)
                 Dim lotNumb As String = dtGrid.Rows(Indx).Cells("Лот_Номер").Value.ToString
-                Using strConn As New OleDbConnection(String.Format(strConnBD, strBD))
+                Using conn As New OleDbConnection(String.Format(strConnBD, strBD))
                     Try
                         Dim cmd1 As OleDbCommand
-                        strConn.Open()
+                        conn.Open()
                         ' The date and the lot number go into the text. The other ? marks bind in
                         ' the order Год, КодСубъектаРФ, КодЛесничества, Аукцион_Номер,
                         ' КодЛесничестваАук.
                         cmd1 = New OleDbCommand(String.Format("DELETE FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничества=? AND Аукцион_Дата={0} AND Аукцион_Номер=? AND Лот_Номер={1} AND КодЛесничестваАук=?;",
-                                                       aukDate, lotNumb), strConn)
+                                                       aukDate, lotNumb), conn)
                         cmd1.Parameters.AddWithValue("@Год", codeYear)
                         cmd1.Parameters.AddWithValue("@КодСубъектаРФ", codeSub)
                         cmd1.Parameters.AddWithValue("@КодЛесничества", lesCode)

@@ -1218,7 +1218,7 @@ Module m_Functions
             Dim folder As String = Application.StartupPath & "\АрхивыДляПересылки\"
 
             ' Double quotes are not allowed in Windows file names.
-            nameFileZip = nameFileZip.Replace(Chr(34), "")
+            nameFileZip = nameFileZip.Replace(ControlChars.Quote, "")
 
             ' File.Copy does not overwrite, so an old package is removed first. A folder with that
             ' name would make the copy fail, hence the check below.
